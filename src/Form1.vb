@@ -1,0 +1,34 @@
+Partial Public Class Form1
+    Inherits System.Windows.Forms.Form
+
+    ''' <summary>
+    ''' The file dialog needs a single-threaded apartment.
+    ''' </summary>
+    <STAThread()>
+    Shared Sub Main()
+        Application.Run(New Form1())
+    End Sub 'Main
+
+    Public Sub New()
+        InitializeComponent()
+    End Sub
+
+    Private Sub btnDisplay_Click(sender As Object, e As EventArgs) Handles btnDisplay.Click
+        If ofd.ShowDialog() <> DialogResult.OK Then
+            Return
+        End If
+        pic.Image = Image.FromFile(ofd.FileName)
+        ' Set only after the load succeeds, so a failed load leaves the old path shown.
+        lblFile.Text = ofd.FileName
+    End Sub
+
+    Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
+        lblFile.Text = ""
+        pic.Image = Nothing
+    End Sub
+
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        Close()
+    End Sub
+
+End Class
