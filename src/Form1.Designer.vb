@@ -7,6 +7,7 @@ Partial Public Class Form1
     Friend WithEvents lblFile As Label
     Friend WithEvents Label1 As Label
     Friend WithEvents ofd As OpenFileDialog
+    Private components As System.ComponentModel.IContainer
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         If disposing Then
