@@ -17,7 +17,12 @@ Partial Public Class Form1
         If ofd.ShowDialog() <> DialogResult.OK Then
             Return
         End If
-        pic.Image = Image.FromFile(ofd.FileName)
+        Try
+            pic.Image = Image.FromFile(ofd.FileName)
+        Catch ex As OutOfMemoryException ' what Image.FromFile throws for a file that is not an image
+            MessageBox.Show("Not a valid image: " & ofd.FileName, Text)
+            Return
+        End Try
         ' Set only after the load succeeds, so a failed load leaves the old path shown.
         lblFile.Text = ofd.FileName
     End Sub

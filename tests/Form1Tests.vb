@@ -74,7 +74,7 @@ Public Class Form1Tests
     End Sub
 
     <Fact>
-    Public Sub DisplayOfAFileThatIsNoImageThrowsAndKeepsTheOldOne()
+    Public Sub DisplayOfAFileThatIsNoImageSaysSoAndKeepsTheOldOne()
         Using form As New Form1()
             form.Show()
             Dim image = MakeImage("image.png", 30, 20)
@@ -82,7 +82,20 @@ Public Class Form1Tests
             File.WriteAllText(text, "not an image")
             Choose(form, image)
             Dim shownImage = form.pic.Image
-            Assert.ThrowsAny(Of Exception)(Sub() Choose(form, text))
+            Dim told = False
+            Dim timer As New Timer() With {.Interval = 100}
+            AddHandler timer.Tick,
+                Sub()
+                    Dim box = Application.OpenForms.Cast(Of Form)().FirstOrDefault(Function(f) f.Visible AndAlso f IsNot form AndAlso f.Text = form.Text)
+                    If box Is Nothing Then Return
+                    timer.Stop()
+                    told = True
+                    box.Close()
+                End Sub
+            timer.Start()
+            Choose(form, text)
+            timer.Dispose()
+            Assert.True(told)
             Assert.Equal(image, form.lblFile.Text)
             Assert.Same(shownImage, form.pic.Image)
         End Using
