@@ -17,18 +17,21 @@ Partial Public Class Form1
         If ofd.ShowDialog() <> DialogResult.OK Then
             Return
         End If
+        Dim oldImage = pic.Image
         Try
             pic.Image = Image.FromFile(ofd.FileName)
         Catch ex As OutOfMemoryException ' what Image.FromFile throws for a file that is not an image
             MessageBox.Show("Not a valid image: " & ofd.FileName, Text)
             Return
         End Try
+        oldImage?.Dispose()
         ' Set only after the load succeeds, so a failed load leaves the old path shown.
         lblFile.Text = ofd.FileName
     End Sub
 
     Private Sub btnClear_Click(sender As Object, e As EventArgs) Handles btnClear.Click
         lblFile.Text = ""
+        pic.Image?.Dispose()
         pic.Image = Nothing
     End Sub
 
