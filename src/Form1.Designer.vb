@@ -1,7 +1,7 @@
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
     Friend WithEvents btnClear As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnExit As System.Windows.Forms.Button
     Friend WithEvents pic As System.Windows.Forms.PictureBox
     Friend WithEvents btnDisplay As Button
     Friend WithEvents lblFile As Label
@@ -25,7 +25,7 @@ Partial Public Class Form1
         Me.pic = New System.Windows.Forms.PictureBox()
         Me.btnDisplay = New System.Windows.Forms.Button()
         Me.btnClear = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnExit = New System.Windows.Forms.Button()
         Me.SuspendLayout()
         '
         'Label1
@@ -69,19 +69,19 @@ Partial Public Class Form1
         Me.btnClear.TabIndex = 4
         Me.btnClear.Text = "Clear image"
         '
-        'Button1
+        'btnExit
         '
-        Me.Button1.Location = New System.Drawing.Point(520, 456)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(75, 40)
-        Me.Button1.TabIndex = 5
-        Me.Button1.Text = "Exit"
+        Me.btnExit.Location = New System.Drawing.Point(520, 456)
+        Me.btnExit.Name = "btnExit"
+        Me.btnExit.Size = New System.Drawing.Size(75, 40)
+        Me.btnExit.TabIndex = 5
+        Me.btnExit.Text = "Exit"
         '
         'Form1
         '
         Me.AutoScaleBaseSize = New System.Drawing.Size(9, 22)
         Me.ClientSize = New System.Drawing.Size(616, 501)
-        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.Button1, Me.btnClear, Me.btnDisplay, Me.pic, Me.lblFile, Me.Label1})
+        Me.Controls.AddRange(New System.Windows.Forms.Control() {Me.btnExit, Me.btnClear, Me.btnDisplay, Me.pic, Me.lblFile, Me.Label1})
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 14.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.Name = "Form1"
         Me.Text = "Generalized picture viewer"

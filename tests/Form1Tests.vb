@@ -43,7 +43,7 @@ Public Class Form1Tests
             Sub()
                 timer.Stop()
                 shown = Application.OpenForms.OfType(Of Form1)().Single()
-                shown.Button1.PerformClick()
+                shown.btnExit.PerformClick()
                 closedByExit = shown.IsDisposed
                 shown.Dispose() ' ends Main even when Exit failed to
             End Sub
